@@ -1,0 +1,3 @@
+Public Class hidemytoyspro
+
+End Class
