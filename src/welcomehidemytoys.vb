@@ -15,7 +15,7 @@ Public Class welcomehidemytoys
         Dim provera As Boolean = True
         Try
             mysqlconnection = New MySqlConnection()
-            mysqlconnection.ConnectionString = "server=db4free.net;Port=3306; user id=YOUR_DB_USER; password=YOUR_DB_PASSWORD; database=fmmtrial"
+            mysqlconnection.ConnectionString = "server=" & My.Settings.DatabaseServer & ";Port=3306; user id=YOUR_DB_USER; password=YOUR_DB_PASSWORD; database=fmmtrial"
             mysqlconnection.Open()
         Catch ex As Exception
         End Try
@@ -94,7 +94,7 @@ Public Class welcomehidemytoys
         Else
             Try
                 mysqlconnection3 = New MySqlConnection()
-                mysqlconnection3.ConnectionString = "server=db4free.net;Port=3306; user id=YOUR_DB_USER; password=YOUR_DB_PASSWORD; database=fmmtrial"
+                mysqlconnection3.ConnectionString = "server=" & My.Settings.DatabaseServer & ";Port=3306; user id=YOUR_DB_USER; password=YOUR_DB_PASSWORD; database=fmmtrial"
                 mysqlconnection3.Open()
             Catch ex As Exception
             End Try

@@ -43,6 +43,15 @@ Namespace My
                 Return defaultInstance
             End Get
         End Property
+
+        <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
+         Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+         Global.System.Configuration.DefaultSettingValueAttribute("db4free.net")> _
+        Public ReadOnly Property DatabaseServer() As String
+            Get
+                Return CType(Me("DatabaseServer"), String)
+            End Get
+        End Property
     End Class
 End Namespace
 
